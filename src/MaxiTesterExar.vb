@@ -162,6 +162,7 @@ Public Class MaxiTesterExar
                 If RXByte = 0 Then
                     RXPtr = OldRXPtr            ' Remove Break from bufferas it overwrites last byte. It will be replaced by CrLf by AppendTextBuffer
                 End If
+                BreakDetected = True
                 ' Invoke runs AppendTextBuffer on the UI thread, which owns Received, and waits
                 ' for it to finish.
                 Invoke(New MethodInvoker(AddressOf AppendTextBuffer))
