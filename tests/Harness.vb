@@ -15,9 +15,14 @@ Friend Module Harness
         Return Form
     End Function
 
-    ''' <summary>Closes the form, answering Yes to its question.</summary>
-    Friend Sub Finish(Form As MaxiTesterExar)
-        If Not Form.IsDisposed Then Answering(Sub() Form.Close(), DialogResult.Yes)
+    ''' <summary>Runs Test on a newly started window, then closes it, answering Yes to its question.</summary>
+    Friend Sub WithForm(Test As Action(Of MaxiTesterExar))
+        Dim Form = StartForm()
+        Try
+            Test(Form)
+        Finally
+            If Not Form.IsDisposed Then Answering(Sub() Form.Close(), DialogResult.Yes)
+        End Try
     End Sub
 
     Friend Function HiddenMember(Of T)(Target As Object, Name As String) As T
@@ -58,11 +63,11 @@ Friend Module Harness
                         If MessageText IsNot Nothing Then
                             Seen.Add(Open)
                             Texts.Add(MessageText.GetValue(Open))
-                            AllControls(Open).OfType(Of Button).First(Function(B) B.Text = Answer.ToString()).PerformClick()
+                            Click(Open, Answer.ToString())
                         ElseIf Open.GetType().Name = "DialogForm" Then
                             Seen.Add(Open)
                             AllControls(Open).OfType(Of ComboBox).First(Function(B) B.GetType() = GetType(ComboBox) AndAlso B.DropDownStyle = ComboBoxStyle.DropDown).Text = FileName
-                            AllControls(Open).OfType(Of Button).First(Function(B) B.Text = "Save").PerformClick()
+                            Click(Open, "Save")
                         End If
                     Next
                 End Sub
@@ -72,9 +77,21 @@ Friend Module Harness
         Return Texts
     End Function
 
+    ''' <summary>Clicks after the timer's tick returns, so that a dialog the click opens is answered too.</summary>
+    Private Sub Click(Dialog As Form, Text As String)
+        Dim Button = AllControls(Dialog).OfType(Of Button).First(Function(B) B.Text = Text)
+        Dialog.BeginInvoke(New MethodInvoker(AddressOf Button.PerformClick))
+    End Sub
+
     Private Function AllControls(Parent As Control) As IEnumerable(Of Control)
         Return Parent.Controls.Cast(Of Control).SelectMany(Function(C) AllControls(C).Prepend(C))
     End Function
+
+    ''' <summary>Moves a bar as the user's scroll does.</summary>
+    Friend Sub ScrollTo(Bar As TrackBar, Value As Integer)
+        Bar.Value = Value
+        GetType(TrackBar).GetMethod("OnScroll", NonPublic).Invoke(Bar, {EventArgs.Empty})
+    End Sub
 
     ''' <summary>The device end of the serial stand-in, opened raw.</summary>
     Friend Function OpenDevice() As IO.Ports.SerialPort

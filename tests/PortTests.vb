@@ -1,157 +1,139 @@
 Public Class PortTests
     <Fact>
     Public Sub SelectingAPortOpensItAt9600WithRtsHandshakeAndLightsTheLamps()
-        Dim Form = StartForm()
-        Try
-            Form.BaudRateBox.Text = "1200"
-            SelectPort(Form)
-            Dim Port = HiddenMember(Of IO.Ports.SerialPort)(Form, "COMPort")
-            Assert.True(Port.IsOpen)
-            Assert.Equal(9600, Port.BaudRate)
-            Assert.Equal(IO.Ports.Handshake.RequestToSend, Port.Handshake)
-            Assert.Equal({"9600", "8", "None", "RequestToSend"}, {Form.BaudRateBox.Text, Form.BitsBox.Text, Form.ParityBox.Text, Form.FlowControlBox.Text})
-            Assert.All({Form.RTSLamp, Form.DTRLamp, Form.CTSLamp, Form.DSRLamp}, Sub(Lamp) Assert.Equal(Color.LightGreen, Lamp.BackColor))
-        Finally
-            Finish(Form)
-        End Try
+        WithForm(
+            Sub(Form)
+                Form.BaudRateBox.Text = "1200"
+                SelectPort(Form)
+                Dim Port = HiddenMember(Of IO.Ports.SerialPort)(Form, "COMPort")
+                Assert.True(Port.IsOpen)
+                Assert.Equal(9600, Port.BaudRate)
+                Assert.Equal(IO.Ports.Handshake.RequestToSend, Port.Handshake)
+                Assert.Equal({"9600", "8", "None", "RequestToSend"}, {Form.BaudRateBox.Text, Form.BitsBox.Text, Form.ParityBox.Text, Form.FlowControlBox.Text})
+                Assert.All({Form.RTSLamp, Form.DTRLamp, Form.CTSLamp, Form.DSRLamp}, Sub(Lamp) Assert.Equal(Color.LightGreen, Lamp.BackColor))
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub PortSettingsReachThePort()
-        Dim Form = StartForm()
-        Try
-            SelectPort(Form)
-            Dim Port = HiddenMember(Of IO.Ports.SerialPort)(Form, "COMPort")
-            Form.BaudRateBox.SelectedItem = "1200"
-            Form.FlowControlBox.SelectedItem = "None"
-            Assert.Equal(1200, Port.BaudRate)
-            Assert.Equal(IO.Ports.Handshake.None, Port.Handshake)
-        Finally
-            Finish(Form)
-        End Try
+        WithForm(
+            Sub(Form)
+                SelectPort(Form)
+                Dim Port = HiddenMember(Of IO.Ports.SerialPort)(Form, "COMPort")
+                Form.BaudRateBox.SelectedItem = "1200"
+                Form.FlowControlBox.SelectedItem = "None"
+                Assert.Equal(1200, Port.BaudRate)
+                Assert.Equal(IO.Ports.Handshake.None, Port.Handshake)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub PinChangesUpdateTheLamps()
-        Dim Form = StartForm()
-        Try
-            SelectPort(Form)
-            Form.CTSLamp.BackColor = Color.Gray
-            Form.DSRLamp.BackColor = Color.Gray
-            PinChanged(Form, IO.Ports.SerialPinChange.CtsChanged)
-            Assert.Equal(Color.LightGreen, Form.CTSLamp.BackColor)
-            Assert.Equal(Color.LightGreen, Form.DSRLamp.BackColor)
-        Finally
-            Finish(Form)
-        End Try
+        WithForm(
+            Sub(Form)
+                SelectPort(Form)
+                Form.CTSLamp.BackColor = Color.Gray
+                Form.DSRLamp.BackColor = Color.Gray
+                PinChanged(Form, IO.Ports.SerialPinChange.CtsChanged)
+                Assert.Equal(Color.LightGreen, Form.CTSLamp.BackColor)
+                Assert.Equal(Color.LightGreen, Form.DSRLamp.BackColor)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub SendTurnsHexPairsAndQuotedTextIntoBytes()
-        Dim Form = StartForm()
-        Try
-            SelectPort(Form)
-            Using Device = OpenDevice()
-                Form.AsciiHexSelect.Checked = True
-                Form.Transmitted.Text = "4 1 42 ""x""""y"" 4"
-                Form.SendButton.PerformClick()
-                Assert.Equal("41 42 78 22 79", ReadDevice(Device))
+        WithForm(
+            Sub(Form)
+                SelectPort(Form)
+                Using Device = OpenDevice()
+                    Form.AsciiHexSelect.Checked = True
+                    Form.Transmitted.Text = "4 1 42 ""x""""y"" 4"
+                    Form.SendButton.PerformClick()
+                    Assert.Equal("41 42 78 22 79", ReadDevice(Device))
 
-                ' The Exar modes send a zero after each byte; the FIFO wait that follows needs
-                ' the Exar driver, which only Windows has.
-                Form.EXAR21B.Checked = True
-                Form.Transmitted.Text = "41 ""B"""
-                Assert.Throws(Of EntryPointNotFoundException)(Sub() Form.SendButton.PerformClick())
-                Assert.Equal("41 00 42 00", ReadDevice(Device))
-            End Using
-        Finally
-            Finish(Form)
-        End Try
+                    ' The Exar modes send a zero after each byte; the FIFO wait that follows needs
+                    ' the Exar driver, which only Windows has.
+                    Form.EXAR21B.Checked = True
+                    Form.Transmitted.Text = "41 ""B"""
+                    Assert.Throws(Of EntryPointNotFoundException)(Sub() Form.SendButton.PerformClick())
+                    Assert.Equal("41 00 42 00", ReadDevice(Device))
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub BreakSendsAZeroByte()
-        Dim Form = StartForm()
-        Try
-            SelectPort(Form)
-            Using Device = OpenDevice()
-                Form.BreakButton.PerformClick()
-                Assert.Equal("00", ReadDevice(Device))
-            End Using
-        Finally
-            Finish(Form)
-        End Try
+        WithForm(
+            Sub(Form)
+                SelectPort(Form)
+                Using Device = OpenDevice()
+                    Form.BreakButton.PerformClick()
+                    Assert.Equal("00", ReadDevice(Device))
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub BreakSendAndBreakLoadSendSendTheTelegramAfterTheBreak()
-        Dim Form = StartForm()
-        Try
-            SelectPort(Form)
-            Using Device = OpenDevice()
-                Form.PollSelect.Checked = True
-                Form.Transmitted.Text = "41 42"
-                Form.BreakSendButton.PerformClick()
-                Assert.Equal("00 41 42", ReadDevice(Device))
-                Form.PNSID.Text = "Q5"
-                Form.BreakLoadSendButton.PerformClick()
-                Assert.Equal("00 00 2F", ReadDevice(Device))
-            End Using
-        Finally
-            Finish(Form)
-        End Try
+        WithForm(
+            Sub(Form)
+                SelectPort(Form)
+                Using Device = OpenDevice()
+                    Form.PollSelect.Checked = True
+                    Form.Transmitted.Text = "41 42"
+                    Form.BreakSendButton.PerformClick()
+                    Assert.Equal("00 41 42", ReadDevice(Device))
+                    Form.PNSID.Text = "Q5"
+                    Form.BreakLoadSendButton.PerformClick()
+                    Assert.Equal("00 00 2F", ReadDevice(Device))
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub UartReceiveShowsEachTelegramAsGroupedHexAfterItsBreak()
-        Dim Form = StartForm()
-        Try
-            SelectPort(Form)
-            Form.Received.Text = ""
-            Using Device = OpenDevice()
-                Device.Write({1, 2, 3, 4, 5, 0}, 0, 6)
-                DataReceived(Form, 6)
-                Assert.Equal("", Form.Received.Text)
-                PinChanged(Form, IO.Ports.SerialPinChange.Break)
-                Assert.Equal("01 02 03 04   05 " & vbCrLf, Form.Received.Text)
-            End Using
-        Finally
-            Finish(Form)
-        End Try
+        WithForm(
+            Sub(Form)
+                SelectPort(Form)
+                Form.Received.Text = ""
+                Using Device = OpenDevice()
+                    Device.Write({1, 2, 3, 4, 5, 0}, 0, 6)
+                    DataReceived(Form, 6)
+                    Assert.Equal("", Form.Received.Text)
+                    PinChanged(Form, IO.Ports.SerialPinChange.Break)
+                    Assert.Equal("01 02 03 04   05 " & vbCrLf, Form.Received.Text)
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub ExarReceiveTakesBytePairsEndingInABreak()
-        Dim Form = StartForm()
-        Try
-            SelectPort(Form)
-            Form.EXAR21V.Checked = True
-            Form.Received.Text = ""
-            Using Device = OpenDevice()
-                Device.Write({&H41, 0, &H42, 0, 0, 6}, 0, 6)
-                DataReceived(Form, 6)
-                Assert.Equal("41 42 " & vbCrLf, Form.Received.Text)
+        WithForm(
+            Sub(Form)
+                SelectPort(Form)
+                Form.EXAR21V.Checked = True
+                Form.Received.Text = ""
+                Using Device = OpenDevice()
+                    Device.Write({&H41, 0, &H42, 0, 0, 6}, 0, 6)
+                    DataReceived(Form, 6)
+                    Assert.Equal("41 42 " & vbCrLf, Form.Received.Text)
 
-                Device.Write({&H41, 5}, 0, 2)
-                Dim Messages = Answering(Sub() DataReceived(Form, 2))
-                Assert.Equal({"Synchronization lost. Input buffer discarded"}, Messages)
-            End Using
-        Finally
-            Finish(Form)
-        End Try
+                    Device.Write({&H41, 5}, 0, 2)
+                    Dim Messages = Answering(Sub() DataReceived(Form, 2))
+                    Assert.Equal({"Synchronization lost. Input buffer discarded"}, Messages)
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub SendAndBreakWithNoPortOpenAskForOne()
-        Dim Form = StartForm()
-        Try
-            Dim Messages = Answering(Sub()
-                                         Form.SendButton.PerformClick()
-                                         Form.BreakButton.PerformClick()
+        WithForm(
+            Sub(Form)
+                Dim Messages = Answering(Sub()
+                                             Form.SendButton.PerformClick()
+                                             Form.BreakButton.PerformClick()
                                      End Sub)
             Assert.Equal({"COM port is closed. Please select a COM port", "No COM Port Selected"}, Messages)
-        Finally
-            Finish(Form)
-        End Try
+            End Sub)
     End Sub
 End Class
