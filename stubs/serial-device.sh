@@ -12,7 +12,8 @@ if [ ! -f "$shim" ] || [ "$here/ptyshim.c" -nt "$shim" ]; then
     mkdir -p "$here/build"
     gcc -shared -fPIC -O2 -o "$shim" "$here/ptyshim.c" -ldl
 fi
-rm -f /dev/ttyUSB0 "$SERIAL_DEVICE"
+[ -L /dev/ttyUSB0 ] && rm -f /dev/ttyUSB0   # a link left by an earlier run, never a real port
+rm -f "$SERIAL_DEVICE"
 socat pty,raw,echo=0,link=/dev/ttyUSB0 pty,raw,echo=0,link="$SERIAL_DEVICE" &
 socat_pid=$!
 trap 'kill $socat_pid 2>/dev/null || true' EXIT
