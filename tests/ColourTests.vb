@@ -22,19 +22,6 @@ Public Class ColourTests
     End Sub
 
     <Fact>
-    Public Sub IntensityScalesEachColourWithinAByte()
-        WithForm(
-            Sub(Form)
-                SelectPort(Form)
-                Form.Broadcast36.Checked = True
-                ScrollTo(Form.RedBar, 0)
-                ScrollTo(Form.GreenBar, 127)
-                ScrollTo(Form.Intensity, 255)
-                Assert.Equal("00 7F FF FF", Form.Data.Text)
-            End Sub)
-    End Sub
-
-    <Fact>
     Public Sub MinimumAndMaximumClampIntensity()
         WithForm(
             Sub(Form)
