@@ -105,8 +105,8 @@ Public Class MaxiTesterExar
     ''' <summary>
     ''' Converts pending bytes to hex text in RXArray. In the Exar modes every character arrives as
     ''' a data byte plus a second byte. The pair 00 06 is taken as a break and ends the loop. Any
-    ''' other nonzero second byte discards the input and restarts the buffer. This runs both on the
-    ''' serial event thread (LampsAndReceive) and on the UI thread (AppendTextBuffer).
+    ''' other nonzero second byte discards the input and restarts the buffer. This runs on the UI
+    ''' thread only (LampsAndReceive and AppendTextBuffer).
     ''' </summary>
     Private Sub FillBuffer()
         ' One byte adds at most five characters: two digits, a space, and either CrLf or two
@@ -155,6 +155,10 @@ Public Class MaxiTesterExar
     End Sub
 
     Private Sub LampsAndReceive(ByVal sender As Object, ByVal e As IO.Ports.SerialPinChangedEventArgs) Handles COMPort.PinChanged
+        If InvokeRequired Then          ' The lamps and the receive buffer belong to the UI thread
+            Invoke(New IO.Ports.SerialPinChangedEventHandler(AddressOf LampsAndReceive), sender, e)
+            Return
+        End If
         UpdateLamps()
         If UARTSelected.Checked Then
             If e.EventType = IO.Ports.SerialPinChange.Break Then
@@ -194,12 +198,13 @@ Public Class MaxiTesterExar
     End Sub
 
     ''' <summary>
-    ''' Text reaches Received only after a break, so each telegram appears as one block ending in
-    ''' CrLf. SpaceCount is reset so the grouping restarts with the next telegram.
+    ''' Text reaches Received only after a break, or when a long telegram fills RXArray, so each
+    ''' telegram appears as one block ending in CrLf. SpaceCount is reset so the grouping restarts
+    ''' with the next telegram.
     ''' </summary>
     Private Sub AppendTextBuffer()
         FillBuffer()
-        If BreakDetected Then
+        If BreakDetected Or RXPtr >= 2048 Then
             RXArray(RXPtr) = ControlChars.Cr     ' remove break
             RXPtr += 1
             RXArray(RXPtr) = ControlChars.Lf
@@ -289,10 +294,10 @@ Public Class MaxiTesterExar
                 MsgBox(ex.Message & "  Check CTS signal or set Flow Control to None.")
             End Try
 
-            ' Busy-waits on the UI thread. The CTS test applies in every mode, so this loop does
-            ' not return while CTS is not held.
+            ' Busy-waits on the UI thread. With RTS handshake it also waits, in every mode, until
+            ' CTS is held.
             Do
-            Loop While (UARTSelected.Checked = False AndAlso ReadReg(&HC81UI) > 0) Or Not COMPort.CtsHolding       ' Wait until transmit FIFO is empty
+            Loop While (UARTSelected.Checked = False AndAlso ReadReg(&HC81UI) > 0) Or (COMPort.Handshake = IO.Ports.Handshake.RequestToSend And Not COMPort.CtsHolding)       ' Wait until transmit FIFO is empty
 
         Else
             MsgBox("COM port is closed. Please select a COM port")      ' If no COM port is selected then pop up a window
@@ -533,9 +538,9 @@ Public Class MaxiTesterExar
                 COMPort.BreakState = False                      ' Release break
             End If
 
-            ' Blocks the UI thread until CTS is held, with no timeout.
+            ' With RTS handshake, blocks the UI thread until CTS is held, with no timeout.
             If EXAR21B.Checked Then
-                Do While COMPort.CtsHolding = False
+                Do While COMPort.CtsHolding = False And COMPort.Handshake = IO.Ports.Handshake.RequestToSend
                     Threading.Thread.Sleep(0)
                 Loop
                 WriteReg(&HC0AUI, Waittime)                 ' Send break
@@ -543,7 +548,7 @@ Public Class MaxiTesterExar
             End If
 
             If EXAR21V.Checked Then
-                Do While COMPort.CtsHolding = False
+                Do While COMPort.CtsHolding = False And COMPort.Handshake = IO.Ports.Handshake.RequestToSend
                     Threading.Thread.Sleep(0)
                 Loop
                 ' This path releases the break with a second write; the EXAR21B path above writes
@@ -1157,7 +1162,7 @@ Public Class MaxiTesterExar
         End If
 
         Marshal.Copy(outPtr, ExarReadBuffer, 0, 2)
-        Return (ExarReadBuffer(1) << 0) Or ExarReadBuffer(0)
+        Return (CUShort(ExarReadBuffer(1)) << 8) Or ExarReadBuffer(0)
     End Function
 
     Private Sub IntensitySend()

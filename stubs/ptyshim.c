@@ -1,11 +1,13 @@
 /* Stand-in for a serial adapter's modem lines, preloaded by serial-device.sh: a pseudo-terminal
    has no modem lines, no serial settings and no break. Where the kernel refuses a pty (ENOTTY),
-   this answers instead: CTS and DSR held, DTR and RTS kept as set, a nonzero baud_base for the
-   non-standard rates. A break is written as one zero byte, as a Linux UART reads one. */
+   this answers instead: DTR and RTS kept as set, a nonzero baud_base for the non-standard rates.
+   CTS and DSR are held, or wired to RTS and DTR of the device end ($SERIAL_DEVICE) while this
+   process has that end open. A break is written as one zero byte, as a Linux UART reads one. */
 #define _GNU_SOURCE
 #include <dlfcn.h>
 #include <errno.h>
 #include <stdarg.h>
+#include <stdlib.h>
 #include <string.h>
 #include <sys/ioctl.h>
 #include <sys/stat.h>
@@ -17,11 +19,19 @@
 #define MAX_FD 1024
 static int lines[MAX_FD];
 static struct serial_struct settings[MAX_FD];
+static int device_lines = -1;   /* DTR and RTS of the device end; -1 while it is not open here */
 
 static int is_pty(int fd)
 {
     struct stat st;
     return fstat(fd, &st) == 0 && S_ISCHR(st.st_mode) && major(st.st_rdev) >= 136 && major(st.st_rdev) <= 143;
+}
+
+static int is_device(int fd)
+{
+    struct stat st, device;
+    const char *path = getenv("SERIAL_DEVICE");
+    return path && stat(path, &device) == 0 && fstat(fd, &st) == 0 && st.st_rdev == device.st_rdev;
 }
 
 int ioctl(int fd, unsigned long request, ...)
@@ -38,17 +48,20 @@ int ioctl(int fd, unsigned long request, ...)
         return result;
     switch (request) {
     case TIOCMGET:
-        *(int *)arg = lines[fd] | TIOCM_CTS | TIOCM_DSR;
+        if (device_lines < 0 || is_device(fd))
+            *(int *)arg = lines[fd] | TIOCM_CTS | TIOCM_DSR;
+        else
+            *(int *)arg = lines[fd] | (device_lines & TIOCM_RTS ? TIOCM_CTS : 0) | (device_lines & TIOCM_DTR ? TIOCM_DSR : 0);
         return 0;
     case TIOCMSET:
         lines[fd] = *(int *)arg & (TIOCM_DTR | TIOCM_RTS);
-        return 0;
+        break;
     case TIOCMBIS:
         lines[fd] |= *(int *)arg & (TIOCM_DTR | TIOCM_RTS);
-        return 0;
+        break;
     case TIOCMBIC:
         lines[fd] &= ~*(int *)arg;
-        return 0;
+        break;
     case TIOCGSERIAL:
         if (settings[fd].baud_base == 0)
             settings[fd].baud_base = 24000000;
@@ -57,8 +70,22 @@ int ioctl(int fd, unsigned long request, ...)
     case TIOCSSERIAL:
         memcpy(&settings[fd], arg, sizeof settings[fd]);
         return 0;
+    default:
+        return result;
     }
-    return result;
+    if (is_device(fd))
+        device_lines = lines[fd];
+    return 0;
+}
+
+int close(int fd)
+{
+    static int (*real_close)(int);
+    if (!real_close)
+        real_close = dlsym(RTLD_NEXT, "close");
+    if (device_lines >= 0 && is_device(fd))
+        device_lines = -1;
+    return real_close(fd);
 }
 
 int tcsendbreak(int fd, int duration)

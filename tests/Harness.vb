@@ -31,7 +31,7 @@ Friend Module Harness
 
     ''' <summary>
     ''' Mono never raises the port's DataReceived and PinChanged events: the tests call the
-    ''' form's handlers as the port would, once the device's bytes have arrived.
+    ''' form's handlers as the port would, on another thread, once the device's bytes have arrived.
     ''' </summary>
     Friend Sub DataReceived(Form As MaxiTesterExar, Count As Integer)
         Dim Port = HiddenMember(Of IO.Ports.SerialPort)(Form, "COMPort")
@@ -39,12 +39,29 @@ Friend Module Harness
         Do While Port.BytesToRead < Count AndAlso Waited.ElapsedMilliseconds < 2000
             Threading.Thread.Sleep(10)
         Loop
-        GetType(MaxiTesterExar).GetMethod("ExarReceive", NonPublic).Invoke(Form, {Port, Nothing})
+        OnPortThread(Sub() GetType(MaxiTesterExar).GetMethod("ExarReceive", NonPublic).Invoke(Form, {Port, Nothing}))
     End Sub
 
     Friend Sub PinChanged(Form As MaxiTesterExar, Change As IO.Ports.SerialPinChange)
         Dim Args = Activator.CreateInstance(GetType(IO.Ports.SerialPinChangedEventArgs), NonPublic, Nothing, {Change}, Nothing)
-        GetType(MaxiTesterExar).GetMethod("LampsAndReceive", NonPublic).Invoke(Form, {Form, Args})
+        OnPortThread(Sub() GetType(MaxiTesterExar).GetMethod("LampsAndReceive", NonPublic).Invoke(Form, {Form, Args}))
+    End Sub
+
+    ''' <summary>
+    ''' Runs Handler on a pool thread, where the port raises its events, while this thread serves
+    ''' the form's Invoke calls; a control touched from the pool thread throws.
+    ''' </summary>
+    Private Sub OnPortThread(Handler As Action)
+        Control.CheckForIllegalCrossThreadCalls = True
+        Dim Running = Threading.Tasks.Task.Run(Handler)
+        Dim Waited = Stopwatch.StartNew()
+        Do Until Running.IsCompleted OrElse Waited.ElapsedMilliseconds > 5000
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Control.CheckForIllegalCrossThreadCalls = False
+        Assert.True(Running.IsCompleted, "The port's event handler did not return")
+        Running.Wait()
     End Sub
 
     ''' <summary>
@@ -93,9 +110,12 @@ Friend Module Harness
         GetType(TrackBar).GetMethod("OnScroll", NonPublic).Invoke(Bar, {EventArgs.Empty})
     End Sub
 
-    ''' <summary>The device end of the serial stand-in, opened raw.</summary>
+    ''' <summary>
+    ''' The device end of the serial stand-in, opened raw. Its RTS and DTR, held here, are the
+    ''' port's CTS and DSR while it is open.
+    ''' </summary>
     Friend Function OpenDevice() As IO.Ports.SerialPort
-        Dim Device As New IO.Ports.SerialPort(Environment.GetEnvironmentVariable("SERIAL_DEVICE")) With {.ReadTimeout = 2000}
+        Dim Device As New IO.Ports.SerialPort(Environment.GetEnvironmentVariable("SERIAL_DEVICE")) With {.ReadTimeout = 2000, .RtsEnable = True, .DtrEnable = True}
         Device.Open()
         Device.DiscardInBuffer()
         Return Device

@@ -32,11 +32,12 @@ Public Class PortTests
         WithForm(
             Sub(Form)
                 SelectPort(Form)
-                Form.CTSLamp.BackColor = Color.Gray
-                Form.DSRLamp.BackColor = Color.Gray
-                PinChanged(Form, IO.Ports.SerialPinChange.CtsChanged)
-                Assert.Equal(Color.LightGreen, Form.CTSLamp.BackColor)
-                Assert.Equal(Color.LightGreen, Form.DSRLamp.BackColor)
+                Using Device = OpenDevice()
+                    Device.RtsEnable = False
+                    PinChanged(Form, IO.Ports.SerialPinChange.CtsChanged)
+                    Assert.Equal(Color.Gray, Form.CTSLamp.BackColor)
+                    Assert.Equal(Color.LightGreen, Form.DSRLamp.BackColor)
+                End Using
             End Sub)
     End Sub
 
@@ -57,6 +58,35 @@ Public Class PortTests
                     Form.Transmitted.Text = "41 ""B"""
                     Assert.Throws(Of EntryPointNotFoundException)(Sub() Form.SendButton.PerformClick())
                     Assert.Equal("41 00 42 00", ReadDevice(Device))
+                End Using
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SendAndBreakWaitForCtsOnlyWithRtsHandshake()
+        WithForm(
+            Sub(Form)
+                SelectPort(Form)
+                Using Device = OpenDevice()
+                    Dim RaiseCtsLater = Function()
+                                            Device.RtsEnable = False
+                                            Return Threading.Tasks.Task.Delay(1000).ContinueWith(Sub(T) Device.RtsEnable = True)
+                                        End Function
+                    Form.Transmitted.Text = "43"
+                    Dim Waited = Stopwatch.StartNew()
+                    RaiseCtsLater()
+                    Form.SendButton.PerformClick()
+                    Assert.InRange(Waited.ElapsedMilliseconds, 900, 5000)
+
+                    Form.FlowControlBox.SelectedItem = "None"
+                    Waited.Restart()
+                    Dim Raised = RaiseCtsLater()
+                    Form.SendButton.PerformClick()
+                    Form.EXAR21B.Checked = True
+                    Assert.Throws(Of EntryPointNotFoundException)(Sub() Form.BreakButton.PerformClick())
+                    Assert.InRange(Waited.ElapsedMilliseconds, 0, 500)
+                    Raised.Wait()
+                    Assert.Equal("43 43", ReadDevice(Device))
                 End Using
             End Sub)
     End Sub
@@ -102,6 +132,14 @@ Public Class PortTests
                     Assert.Equal("", Form.Received.Text)
                     PinChanged(Form, IO.Ports.SerialPinChange.Break)
                     Assert.Equal("01 02 03 04   05 " & vbCrLf, Form.Received.Text)
+
+                    ' A telegram longer than the buffer holds is shown whole.
+                    Form.Received.Text = ""
+                    Dim Telegram(600) As Byte
+                    Device.Write(Telegram, 0, 601)
+                    DataReceived(Form, 601)
+                    PinChanged(Form, IO.Ports.SerialPinChange.Break)
+                    Assert.Equal(600, Form.Received.Text.Split({" "c, vbCr(0), vbLf(0)}, StringSplitOptions.RemoveEmptyEntries).Length)
                 End Using
             End Sub)
     End Sub
