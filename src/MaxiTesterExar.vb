@@ -167,8 +167,8 @@ Public Class MaxiTesterExar
                     RXPtr = OldRXPtr            ' Remove Break from bufferas it overwrites last byte. It will be replaced by CrLf by AppendTextBuffer
                 End If
                 BreakDetected = True
-                ' Invoke runs AppendTextBuffer on the UI thread, which owns Received, and waits
-                ' for it to finish.
+                ' This already runs on the UI thread, which owns Received, so Invoke runs
+                ' AppendTextBuffer at once.
                 Invoke(New MethodInvoker(AddressOf AppendTextBuffer))
             End If
         End If
