@@ -87,8 +87,8 @@ Public Class MaxiTesterExar
                        ByRef BytesReturned As Integer,
                        ByVal Overlapped As IntPtr) As Integer
 
-    Private ExarReadCode As Long = CTL_CODE(FILE_DEVICE_UNKNOWN, 2069, 0, 0)
-    Private ExarWriteCode As Long = CTL_CODE(FILE_DEVICE_UNKNOWN, 2070, 0, 0)
+    Private ExarReadCode As Long = CTL_CODE(FILE_DEVICE_UNKNOWN, 2069, METHOD_BUFFERED, FILE_ANY_ACCESS)
+    Private ExarWriteCode As Long = CTL_CODE(FILE_DEVICE_UNKNOWN, 2070, METHOD_BUFFERED, FILE_ANY_ACCESS)
     Private ReturnedBytes As Integer
 
     ''' <summary>
