@@ -132,19 +132,19 @@ Public Class MaxiTesterExar
                 OldRXPtr = RXPtr
                 RXArray(RXPtr) = LUT(RXByte >> 4)
                 RXPtr += 1
-                RXArray(RXPtr) = LUT(RXByte And &HFUI)
+                RXArray(RXPtr) = LUT(RXByte And &HF)
                 RXPtr += 1
                 RXArray(RXPtr) = " "c
                 RXPtr += 1
                 ' Every 4th byte adds two extra spaces and every 32nd byte a CrLf. The And 31
                 ' wraps the counter from 31 to 0.
-                SpaceCount = (SpaceCount + 1) And 31UI
+                SpaceCount = (SpaceCount + 1) And 31
                 If SpaceCount = 0 Then
                     RXArray(RXPtr) = ControlChars.Cr
                     RXPtr += 1
                     RXArray(RXPtr) = ControlChars.Lf
                     RXPtr += 1
-                ElseIf (SpaceCount And 3UI) = 0 Then
+                ElseIf (SpaceCount And 3) = 0 Then
                     RXArray(RXPtr) = " "c
                     RXPtr += 1
                     RXArray(RXPtr) = " "c
@@ -256,7 +256,7 @@ Public Class MaxiTesterExar
                         ' In the Exar modes each byte is followed by a zero byte, the same
                         ' two-byte-per-character layout FillBuffer reads on receive.
                         If UARTSelected.Checked = False Then
-                            EndOfData(Count) = 0UI
+                            EndOfData(Count) = 0
                             Count += 1
                         End If
                     Else
@@ -264,7 +264,7 @@ Public Class MaxiTesterExar
                             ' Maps 0-9 to 0-9 and both A-F and a-f to 10-15. For 'a', (97 - 48)
                             ' And 31 = 17, and minus 7 gives 10. Characters outside these ranges
                             ' are not checked.
-                            Convert = Convert - 48 And &H1FUI               ' Change Ascii to Hexadecimal
+                            Convert = Convert - 48 And &H1F               ' Change Ascii to Hexadecimal
                             If Convert > 16 Then
                                 Convert = Convert - 7
                             End If
@@ -276,7 +276,7 @@ Public Class MaxiTesterExar
                                 HulpBool = False
                                 Count += 1
                                 If UARTSelected.Checked = False Then
-                                    EndOfData(Count) = 0UI
+                                    EndOfData(Count) = 0
                                     Count += 1
                                 End If
                             Else
@@ -297,7 +297,7 @@ Public Class MaxiTesterExar
             ' Busy-waits on the UI thread. With RTS handshake it also waits, in every mode, until
             ' CTS is held.
             Do
-            Loop While (UARTSelected.Checked = False AndAlso ReadReg(&HC81UI) > 0) Or (COMPort.Handshake = IO.Ports.Handshake.RequestToSend And Not COMPort.CtsHolding)       ' Wait until transmit FIFO is empty
+            Loop While (UARTSelected.Checked = False AndAlso ReadReg(&HC81) > 0) Or (COMPort.Handshake = IO.Ports.Handshake.RequestToSend And Not COMPort.CtsHolding)       ' Wait until transmit FIFO is empty
 
         Else
             MsgBox("COM port is closed. Please select a COM port")      ' If no COM port is selected then pop up a window
@@ -327,12 +327,12 @@ Public Class MaxiTesterExar
                 ' the port open and a fresh handle after every reopen.
                 PortHandle = GetPortHandle(COMPort)
                 If EXAR21B.Checked Then
-                    WriteReg(&HC00UI, 0)
-                    WriteReg(&HD02UI, 1)
-                    WriteReg(&HC00UI, 3)
+                    WriteReg(&HC00, 0)
+                    WriteReg(&HD02, 1)
+                    WriteReg(&HC00, 3)
                 End If
                 If EXAR21V.Checked Then
-                    WriteReg(3UI, 1)
+                    WriteReg(3, 1)
                 End If
             End If
         Catch ex As Exception
@@ -543,7 +543,7 @@ Public Class MaxiTesterExar
                 Do While COMPort.CtsHolding = False And COMPort.Handshake = IO.Ports.Handshake.RequestToSend
                     Threading.Thread.Sleep(0)
                 Loop
-                WriteReg(&HC0AUI, Waittime)                 ' Send break
+                WriteReg(&HC0A, Waittime)                 ' Send break
                 Threading.Thread.Sleep(Waittime)            ' Wait during break
             End If
 
@@ -553,9 +553,9 @@ Public Class MaxiTesterExar
                 Loop
                 ' This path releases the break with a second write; the EXAR21B path above writes
                 ' once.
-                WriteReg(&H14UI, Waittime)                 ' Send break
+                WriteReg(&H14, Waittime)                 ' Send break
                 Threading.Thread.Sleep(Waittime)            ' Wait during break
-                WriteReg(&H14UI, &H0UI)                     ' Release break
+                WriteReg(&H14, 0)                     ' Release break
             End If
         Else
             MsgBox("No COM Port Selected")                          ' Alert user that there is no COM port Selected
@@ -594,38 +594,38 @@ Public Class MaxiTesterExar
                     ' 23:59, is 65019 and still fits.
                     Timer = (Year.Day << 11) + (Year.Hour << 6) + Year.Minute           ' Prepare 16 bit time value
                     ' Adding 0x30 maps 0-9 to '0'-'9', and the extra 7 moves 10-15 to 'A'-'F'.
-                    Display = (Timer >> 12) + &H30US                                    ' Convert to ascii codes 0-9 and maybe A-F
+                    Display = (Timer >> 12) + &H30                                    ' Convert to ascii codes 0-9 and maybe A-F
                     If Display > 57 Then
-                        Display += 7US
+                        Display += 7
                     End If
                     Conva = Chr(Display)
-                    Display = ((Timer >> 8) And &HFUS) + &H30US
+                    Display = ((Timer >> 8) And &HF) + &H30
                     If Display > 57 Then
-                        Display += 7US
+                        Display += 7
                     End If
                     Convb = Chr(Display)
-                    Display = ((Timer >> 4) And &HFUS) + &H30US
+                    Display = ((Timer >> 4) And &HF) + &H30
                     If Display > 57 Then
-                        Display += 7US
+                        Display += 7
                     End If
                     Convc = Chr(Display)
-                    Display = (Timer And &HFUS) + &H30US
+                    Display = (Timer And &HF) + &H30
                     If Display > 57 Then
-                        Display += 7US
+                        Display += 7
                     End If
                     Convd = Chr(Display)
 
                     ' Seconds times four: 45 s gives 180 = B4, and the maximum 59 × 4 = 236 needs
                     ' two digits.
                     Timer = Year.Second << 2            ' Prepare 16 bit seconds value
-                    Display = (Timer >> 4) + &H30US
+                    Display = (Timer >> 4) + &H30
                     If Display > 57 Then
-                        Display += 7US
+                        Display += 7
                     End If
                     Conve = Chr(Display)
-                    Display = (Timer And &HFUS) + &H30US
+                    Display = (Timer And &HF) + &H30
                     If Display > 57 Then
-                        Display += 7US
+                        Display += 7
                     End If
                     Convf = Chr(Display)
                     Transmitted.Text = "00 00 " & Conva & Convb & " " & Convc & Convd & " " & Conve & Convf & " 00 " & GenBits & "0 0C 80"
@@ -659,26 +659,26 @@ Public Class MaxiTesterExar
             If Local.Checked Then
                 ' Bit 15 is the local flag. PNSConvert results stay below 0x8000, so the Or does
                 ' not collide: Q5 gives 002F, and local Q5 gives 802F.
-                TempInt = TempInt Or &H8000I
+                TempInt = TempInt Or &H8000
             End If
 
-            Transmitted.Text = LUT((TempInt >> 12) And &HFUI) & LUT((TempInt >> 8) And &HFUI) & " " & LUT(TempInt >> 4 And &HFUI) & LUT(TempInt And &HFUI) & " " & GenBits & Signature.Text
+            Transmitted.Text = LUT((TempInt >> 12) And &HF) & LUT((TempInt >> 8) And &HF) & " " & LUT(TempInt >> 4 And &HF) & LUT(TempInt And &HF) & " " & GenBits & Signature.Text
         End If
 
         If Broadcast20.Checked Or Broadcast36.Checked Then
             TempInt = PNSConvert()
             If Local.Checked Then
-                TempInt = TempInt Or &H8000I
+                TempInt = TempInt Or &H8000
             End If
-            Transmitted.Text = LUT((TempInt >> 12) And &HFUI) & LUT((TempInt >> 8) And &HFUI) & " " & LUT(TempInt >> 4 And &HFUI) & LUT(TempInt And &HFUI) & " " & Data.Text & " " & GenBits & Signature.Text
+            Transmitted.Text = LUT((TempInt >> 12) And &HF) & LUT((TempInt >> 8) And &HF) & " " & LUT(TempInt >> 4 And &HF) & LUT(TempInt And &HF) & " " & Data.Text & " " & GenBits & Signature.Text
         End If
 
         If PollSelect.Checked Then
             TempInt = PNSConvert()
             If Local.Checked Then
-                TempInt = TempInt Or &H8000I
+                TempInt = TempInt Or &H8000
             End If
-            Transmitted.Text = LUT((TempInt >> 12) And &HFUI) & LUT((TempInt >> 8) And &HFUI) & " " & LUT(TempInt >> 4 And &HFUI) & LUT(TempInt And &HFUI) & " "
+            Transmitted.Text = LUT((TempInt >> 12) And &HF) & LUT((TempInt >> 8) And &HF) & " " & LUT(TempInt >> 4 And &HF) & LUT(TempInt And &HF) & " "
         End If
 
         If LocalAttPollSelect.Checked Then
@@ -687,19 +687,19 @@ Public Class MaxiTesterExar
             ' past the PNS field. AttBase must stay 0-63 to fit under FC00. The word never exceeds
             ' 16 bits, so the shift fits in an Integer. Example: base 63 and attribute 0 give
             ' 0xFFF0 << 15 = 0x7FF80000. Adding O255 (0x7DFF) produces the text "FF F8 7D FF".
-            TempInt = ((Val(AttBase.Text) << 4) + Temp Or &HFC00UI) << 15
+            TempInt = ((Val(AttBase.Text) << 4) + Temp Or &HFC00) << 15
             ' PNS values stay below 0x8000, so the addition only fills the low 15 bits.
             TempInt += PNSConvert()
             ' Only the low digit of bits 24-27 is printed. The leading F here, or 7 in the write
             ' case, supplies the top digit.
-            Transmitted.Text = "F" & LUT((TempInt >> 24) And &HFUI) & " " & LUT(TempInt >> 20 And &HFUI) & LUT(TempInt >> 16 And &HFUI) & " " & LUT(TempInt >> 12 And &HFUI) & LUT(TempInt >> 8 And &HFUI) & " " & LUT(TempInt >> 4 And &HFUI) & LUT(TempInt And &HFUI) & " "
+            Transmitted.Text = "F" & LUT((TempInt >> 24) And &HF) & " " & LUT(TempInt >> 20 And &HF) & LUT(TempInt >> 16 And &HF) & " " & LUT(TempInt >> 12 And &HF) & LUT(TempInt >> 8 And &HF) & " " & LUT(TempInt >> 4 And &HF) & LUT(TempInt And &HF) & " "
         End If
 
         If LocalAttWriteSelect.Checked Then
             Temp = [Enum].Parse(GetType(LocalAtt), Attribute.Text)    ' Calculate local attribute
-            TempInt = ((Val(AttBase.Text) << 4) + Temp Or &HFC00UI) << 15
+            TempInt = ((Val(AttBase.Text) << 4) + Temp Or &HFC00) << 15
             TempInt += PNSConvert()
-            Transmitted.Text = "7" & LUT((TempInt >> 24) And &HFUI) & " " & LUT(TempInt >> 20 And &HFUI) & LUT(TempInt >> 16 And &HFUI) & " " & LUT(TempInt >> 12 And &HFUI) & LUT(TempInt >> 8 And &HFUI) & " " & LUT(TempInt >> 4 And &HFUI) & LUT(TempInt And &HFUI) & " " & Data.Text & " " & GenBits & Signature.Text
+            Transmitted.Text = "7" & LUT((TempInt >> 24) And &HF) & " " & LUT(TempInt >> 20 And &HF) & LUT(TempInt >> 16 And &HF) & " " & LUT(TempInt >> 12 And &HF) & LUT(TempInt >> 8 And &HF) & " " & LUT(TempInt >> 4 And &HF) & LUT(TempInt And &HF) & " " & Data.Text & " " & GenBits & Signature.Text
         End If
 
     End Sub
@@ -1089,11 +1089,11 @@ Public Class MaxiTesterExar
 
         If Convert.StartsWith("Q") AndAlso Char.IsDigit(Convert, 1) Then
             Convert = Convert.Remove(0, 1)
-            TempInt = ((Val(Convert) And 4095UI) << 3) Or &H7UI
+            TempInt = ((Val(Convert) And 4095) << 3) Or &H7
             Return TempInt
         ElseIf Convert.StartsWith("O") AndAlso Char.IsDigit(Convert, 1) Then
             Convert = Convert.Remove(0, 1)
-            TempInt = (Val(Convert) And 255UI) + &H7D00UI
+            TempInt = (Val(Convert) And 255) + &H7D00
             Return TempInt
         End If
     End Function
@@ -1126,10 +1126,10 @@ Public Class MaxiTesterExar
 
         Dim Result As Boolean
 
-        ExarWriteBuffer(0US) = Reg And &HFFUS
-        ExarWriteBuffer(1) = Reg >> 8US And &HFFUS
-        ExarWriteBuffer(2) = Data And &HFFUS
-        ExarWriteBuffer(3) = Data >> 8US And &HFFUS
+        ExarWriteBuffer(0) = Reg And &HFF
+        ExarWriteBuffer(1) = Reg >> 8 And &HFF
+        ExarWriteBuffer(2) = Data And &HFF
+        ExarWriteBuffer(3) = Data >> 8 And &HFF
 
         Marshal.Copy(ExarWriteBuffer, 0, inPtr, 4)
 
@@ -1149,10 +1149,10 @@ Public Class MaxiTesterExar
     Private Function ReadReg(ByVal Reg As UInt16) As UInt16  ' USB Read test
         Dim Result As Boolean
 
-        ExarWriteBuffer(0US) = Reg And &HFFUS
-        ExarWriteBuffer(1) = Reg >> 8US And &HFFUS
-        ExarWriteBuffer(2) = 0US
-        ExarWriteBuffer(3) = 0US
+        ExarWriteBuffer(0) = Reg And &HFF
+        ExarWriteBuffer(1) = Reg >> 8 And &HFF
+        ExarWriteBuffer(2) = 0
+        ExarWriteBuffer(3) = 0
 
         Marshal.Copy(ExarWriteBuffer, 0, inPtr, 4)
 
@@ -1168,22 +1168,22 @@ Public Class MaxiTesterExar
     Private Sub IntensitySend()
         ' Scales each channel by Intensity without exceeding 255. Bar 255 at intensity 255 gives
         ' 256 × 255 >> 8 = 255, bar 0 gives 0, and bar 127 at 128 gives 64.
-        Calculate = ((RedBar.Value + 1US) * Intensity.Value) >> 8US 'Keep maximum = 255
+        Calculate = ((RedBar.Value + 1) * Intensity.Value) >> 8 'Keep maximum = 255
         RedValue = Calculate
-        Calculate = ((GreenBar.Value + 1US) * Intensity.Value) >> 8US
+        Calculate = ((GreenBar.Value + 1) * Intensity.Value) >> 8
         GreenValue = Calculate
-        Calculate = ((BlueBar.Value + 1US) * Intensity.Value) >> 8US
+        Calculate = ((BlueBar.Value + 1) * Intensity.Value) >> 8
         BlueValue = Calculate
-        Calculate = ((WhiteBar.Value + 1US) * Intensity.Value) >> 8US
+        Calculate = ((WhiteBar.Value + 1) * Intensity.Value) >> 8
         WhiteValue = Calculate
 
         ' The 36-bit broadcast sends red, green, blue and white; the 20-bit broadcast sends only
         ' blue and white.
         Data.Text = ""
         If Broadcast36.Checked Then
-            Data.Text = LUT(RedValue >> 4UI) & LUT(RedValue And &HFUI) & " " & LUT(GreenValue >> 4UI) & LUT(GreenValue And &HFUI) & " "
+            Data.Text = LUT(RedValue >> 4) & LUT(RedValue And &HF) & " " & LUT(GreenValue >> 4) & LUT(GreenValue And &HF) & " "
         End If
-        Data.Text = Data.Text & LUT(BlueValue >> 4UI) & LUT(BlueValue And &HFUI) & " " & LUT(WhiteValue >> 4UI) & LUT(WhiteValue And &HFUI)
+        Data.Text = Data.Text & LUT(BlueValue >> 4) & LUT(BlueValue And &HF) & " " & LUT(WhiteValue >> 4) & LUT(WhiteValue And &HF)
         ' Every scroll step sends a full break, load and send. Data must be filled first because
         ' LoadData copies it.
         SendBreak()
@@ -1195,9 +1195,9 @@ Public Class MaxiTesterExar
         SelectedColor.Text = ""
         ' Shows the raw bar values, not the intensity-scaled ones that are sent.
         If Broadcast36.Checked Then
-            SelectedColor.Text = LUT(RedBar.Value >> 4) & LUT(RedBar.Value And &HFUS) & " " & LUT(GreenBar.Value >> 4) & LUT(GreenBar.Value And &HFUS) & " "
+            SelectedColor.Text = LUT(RedBar.Value >> 4) & LUT(RedBar.Value And &HF) & " " & LUT(GreenBar.Value >> 4) & LUT(GreenBar.Value And &HF) & " "
         End If
-        SelectedColor.Text = SelectedColor.Text & LUT(BlueBar.Value >> 4) & LUT(BlueBar.Value And &HFUS) & " " & LUT(WhiteBar.Value >> 4) & LUT(WhiteBar.Value And &HFUS)
+        SelectedColor.Text = SelectedColor.Text & LUT(BlueBar.Value >> 4) & LUT(BlueBar.Value And &HF) & " " & LUT(WhiteBar.Value >> 4) & LUT(WhiteBar.Value And &HF)
     End Sub
 
     Private Sub Intensity_Scroll(ByVal sender As Object, ByVal e As System.EventArgs) Handles Intensity.Scroll
@@ -1259,13 +1259,13 @@ Public Class MaxiTesterExar
         Dim Components, Password0, Password1, Password2, Password3, Password4, Password5, Password6 As Integer
 
         Components = (PNSConvert() << 16) Or &HFFFF
-        Password0 = Components And &H7FFFFFFFI
-        Password1 = Components And &H69969669I
-        Password2 = Components And &HFFFFI
-        Password3 = Components And &HFF00FFI
-        Password4 = Components And &HF0F0F0FI
-        Password5 = Components And &H33333333I
-        Password6 = Components And &H55555555I
+        Password0 = Components And &H7FFFFFFF
+        Password1 = Components And &H69969669
+        Password2 = Components And &HFFFF
+        Password3 = Components And &HFF00FF
+        Password4 = Components And &HF0F0F0F
+        Password5 = Components And &H33333333
+        Password6 = Components And &H55555555
 
         Result = 0
         For Count = 0 To 30         'Calculate 7-bit signature
@@ -1312,7 +1312,7 @@ Public Class MaxiTesterExar
         End If
         ' Test stays below 0x2000, so the first digit is always 0; it becomes the low digit of the
         ' GenBits byte. Example: LAMPCTRL without Auto is 0x1DFF, shown as "0 1D FF".
-        Signature.Text = LUT((Test >> 16) And &HFS) & " " & LUT((Test >> 12) And &HFS) & LUT((Test >> 8) And &HFS) & " " & LUT((Test >> 4) And &HFS) & LUT(Test And &HFS)
+        Signature.Text = LUT((Test >> 16) And &HF) & " " & LUT((Test >> 12) And &HF) & LUT((Test >> 8) And &HF) & " " & LUT((Test >> 4) And &HF) & LUT(Test And &HF)
     End Sub
 
     Private Sub PNSID_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PNSID.SelectedIndexChanged
@@ -1343,7 +1343,7 @@ Public Class MaxiTesterExar
         ' Non-numeric text throws InvalidCastException and a negative number throws
         ' OverflowException. Only the low 20 bits matter.
         Password1 = PasswordText
-        Dim Complement As Integer = (Not CULng(Password1)) And &HFFFFFUL
+        Dim Complement As Integer = (Not Password1) And &HFFFFF
         Dim CalcPassword As String = Hex(Complement)
         ' The two Inserts assume five hex digits. Hex does not pad, so a complement below 0x10000
         ' splits differently, and one below 0x100 makes Insert throw.
