@@ -66,7 +66,6 @@ Public Class MaxiTesterExar
     Private inPtr As IntPtr
     Private outPtr As IntPtr
     Private RedValue, GreenValue, BlueValue, WhiteValue As Byte
-    Private Calculate As UInteger
     Private Password As String
     Private Space As String = " "
     Dim Parity As Boolean
@@ -1085,16 +1084,13 @@ Public Class MaxiTesterExar
 
         Dim Convert As String = PNSID.Text.ToUpper
         If Convert = "" Then Convert = "O255"
-        Dim TempInt As Integer
 
         If Convert.StartsWith("Q") AndAlso Char.IsDigit(Convert, 1) Then
             Convert = Convert.Remove(0, 1)
-            TempInt = ((Val(Convert) And 4095) << 3) Or &H7
-            Return TempInt
+            Return ((Val(Convert) And 4095) << 3) Or &H7
         ElseIf Convert.StartsWith("O") AndAlso Char.IsDigit(Convert, 1) Then
             Convert = Convert.Remove(0, 1)
-            TempInt = (Val(Convert) And 255) + &H7D00
-            Return TempInt
+            Return (Val(Convert) And 255) + &H7D00
         End If
     End Function
 
@@ -1104,16 +1100,12 @@ Public Class MaxiTesterExar
     ''' closed with the port.
     ''' </summary>
     Private Function GetPortHandle(ByVal Port As IO.Ports.SerialPort) As SafeFileHandle
-        Dim m_Stream As Object
-        Dim m_Type As Type
-        Dim m_Handle As SafeFileHandle
+        Dim PortStream As Object
         Dim fieldInfo As Reflection.FieldInfo
 
-        m_Stream = Port.BaseStream
-        m_Type = m_Stream.GetType()
-        fieldInfo = m_Type.GetField("_handle", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-        m_Handle = fieldInfo.GetValue(m_Stream)
-        Return m_Handle
+        PortStream = Port.BaseStream
+        fieldInfo = PortStream.GetType().GetField("_handle", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Return fieldInfo.GetValue(PortStream)
 
     End Function
 
@@ -1168,14 +1160,10 @@ Public Class MaxiTesterExar
     Private Sub IntensitySend()
         ' Scales each channel by Intensity without exceeding 255. Bar 255 at intensity 255 gives
         ' 256 × 255 >> 8 = 255, bar 0 gives 0, and bar 127 at 128 gives 64.
-        Calculate = ((RedBar.Value + 1) * Intensity.Value) >> 8 'Keep maximum = 255
-        RedValue = Calculate
-        Calculate = ((GreenBar.Value + 1) * Intensity.Value) >> 8
-        GreenValue = Calculate
-        Calculate = ((BlueBar.Value + 1) * Intensity.Value) >> 8
-        BlueValue = Calculate
-        Calculate = ((WhiteBar.Value + 1) * Intensity.Value) >> 8
-        WhiteValue = Calculate
+        RedValue = ((RedBar.Value + 1) * Intensity.Value) >> 8 'Keep maximum = 255
+        GreenValue = ((GreenBar.Value + 1) * Intensity.Value) >> 8
+        BlueValue = ((BlueBar.Value + 1) * Intensity.Value) >> 8
+        WhiteValue = ((WhiteBar.Value + 1) * Intensity.Value) >> 8
 
         ' The 36-bit broadcast sends red, green, blue and white; the 20-bit broadcast sends only
         ' blue and white.
@@ -1344,11 +1332,9 @@ Public Class MaxiTesterExar
         ' OverflowException. Only the low 20 bits matter.
         Password1 = PasswordText
         Dim Complement As Integer = (Not Password1) And &HFFFFF
-        Dim CalcPassword As String = Hex(Complement)
         ' The two Inserts assume five hex digits. Hex does not pad, so a complement below 0x10000
         ' splits differently, and one below 0x100 makes Insert throw.
-        Dim TempPassword As String = CalcPassword.Insert(1, Space)
-        Password = TempPassword.Insert(4, Space)
+        Password = Hex(Complement).Insert(1, Space).Insert(4, Space)
         For BitCounter = 0 To 19
             If (Complement And &H1) = 1 Then
                 Parity = Not Parity
