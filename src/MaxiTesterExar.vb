@@ -750,7 +750,7 @@ Public Class MaxiTesterExar
         COMPort.Parity = [Enum].Parse(GetType(IO.Ports.Parity), ParityBox.Text)
     End Sub
 
-    Private Sub SoftwareFlowControlSelection(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FlowControlBox.SelectedIndexChanged
+    Private Sub FlowControlSelection(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FlowControlBox.SelectedIndexChanged
         COMPort.Handshake = [Enum].Parse(GetType(IO.Ports.Handshake), FlowControlBox.Text)
     End Sub
 
