@@ -224,13 +224,13 @@ Public Class MaxiTesterExar
         Dim TextStr As String
         Dim Quoted As Boolean = False
         Dim LastNybble As Byte = 0
-        Dim HulpBool As Boolean
+        Dim HighNybbleHeld As Boolean
         Dim OldLiteral As Boolean
 
         Count = 0
         Literal = False
         Quoted = False
-        HulpBool = False
+        HighNybbleHeld = False
         If COMPort.IsOpen Then
             TextStr = Transmitted.Text
             For Ptr = 0 To TextStr.Length - 1
@@ -270,9 +270,9 @@ Public Class MaxiTesterExar
                             ' Two digits make a byte whatever the spacing, so "A" & "0 0C 80"
                             ' gives A0 0C 80. An odd digit left at the end of the text is never
                             ' sent.
-                            If HulpBool Then
+                            If HighNybbleHeld Then
                                 EndOfData(Count) = LastNybble + Convert
-                                HulpBool = False
+                                HighNybbleHeld = False
                                 Count += 1
                                 If UARTSelected.Checked = False Then
                                     EndOfData(Count) = 0
@@ -280,7 +280,7 @@ Public Class MaxiTesterExar
                                 End If
                             Else
                                 LastNybble = Convert << 4
-                                HulpBool = True
+                                HighNybbleHeld = True
                             End If
                         End If
                     End If
@@ -563,23 +563,23 @@ Public Class MaxiTesterExar
 
     Private Sub LoadData()
         Dim Conva, Convb, Convc, Convd, Conve, Convf As Char
-        Dim Ptr As Integer = 0
+        Dim GenValue As Integer = 0
         Dim GenBits As Char
         Dim Temp As UInteger
         Dim TempInt As Integer
-        Dim Year As Date
-        Dim Timer As UInt16
+        Dim TimeStamp As Date
+        Dim TimeValue As UInt16
         Dim Display As UInt16
 
         ' Load additional bits sent as binary input from front panel
-        If Bit0.Checked Then Ptr += 8
-        If Bit1.Checked Then Ptr += 4
-        If Bit2.Checked Then Ptr += 2
-        If Bit3.Checked Then Ptr += 1
+        If Bit0.Checked Then GenValue += 8
+        If Bit1.Checked Then GenValue += 4
+        If Bit2.Checked Then GenValue += 2
+        If Bit3.Checked Then GenValue += 1
         ' GenBits becomes the high digit of a byte whose low digit is the first character of the
         ' signature or password text, because Transmit pairs digits across spaces. Bit0 is the
         ' most significant bit, so Bit0 and Bit3 give 9.
-        GenBits = LUT(Ptr)
+        GenBits = LUT(GenValue)
 
         If GlobalAttSelect.Checked Then
             Temp = [Enum].Parse(GetType(GlobalAtt), Attribute.Text)    ' A bit ugly, sorry
@@ -587,28 +587,28 @@ Public Class MaxiTesterExar
                 Case GlobalAtt.Time0
                     ' Date.Parse uses the current culture, matching the Date.Now.ToString text put
                     ' in Data. Any other text throws FormatException.
-                    Year = Date.Parse(Data.Text)
+                    TimeStamp = Date.Parse(Data.Text)
                     ' Packs the time into 16 bits: day in bits 11-15, hour in 6-10, minute in 0-5.
                     ' Day 8 at 14:30 gives 16384 + 896 + 30 = 0x439E. The maximum, day 31 at
                     ' 23:59, is 65019 and still fits.
-                    Timer = (Year.Day << 11) + (Year.Hour << 6) + Year.Minute           ' Prepare 16 bit time value
+                    TimeValue = (TimeStamp.Day << 11) + (TimeStamp.Hour << 6) + TimeStamp.Minute           ' Prepare 16 bit time value
                     ' Adding 0x30 maps 0-9 to '0'-'9', and the extra 7 moves 10-15 to 'A'-'F'.
-                    Display = (Timer >> 12) + &H30                                    ' Convert to ascii codes 0-9 and maybe A-F
+                    Display = (TimeValue >> 12) + &H30                                    ' Convert to ascii codes 0-9 and maybe A-F
                     If Display > 57 Then
                         Display += 7
                     End If
                     Conva = Chr(Display)
-                    Display = ((Timer >> 8) And &HF) + &H30
+                    Display = ((TimeValue >> 8) And &HF) + &H30
                     If Display > 57 Then
                         Display += 7
                     End If
                     Convb = Chr(Display)
-                    Display = ((Timer >> 4) And &HF) + &H30
+                    Display = ((TimeValue >> 4) And &HF) + &H30
                     If Display > 57 Then
                         Display += 7
                     End If
                     Convc = Chr(Display)
-                    Display = (Timer And &HF) + &H30
+                    Display = (TimeValue And &HF) + &H30
                     If Display > 57 Then
                         Display += 7
                     End If
@@ -616,13 +616,13 @@ Public Class MaxiTesterExar
 
                     ' Seconds times four: 45 s gives 180 = B4, and the maximum 59 × 4 = 236 needs
                     ' two digits.
-                    Timer = Year.Second << 2            ' Prepare 16 bit seconds value
-                    Display = (Timer >> 4) + &H30
+                    TimeValue = TimeStamp.Second << 2            ' Prepare 16 bit seconds value
+                    Display = (TimeValue >> 4) + &H30
                     If Display > 57 Then
                         Display += 7
                     End If
                     Conve = Chr(Display)
-                    Display = (Timer And &HF) + &H30
+                    Display = (TimeValue And &HF) + &H30
                     If Display > 57 Then
                         Display += 7
                     End If
@@ -875,8 +875,8 @@ Public Class MaxiTesterExar
             AttBase.Visible = False
             If GlobalAttr = False Then              ' Update selection of attributes if changed between global and local
                 Attribute.Items.Clear()
-                For Each Val As String In [Enum].GetNames(GetType(GlobalAtt))
-                    Attribute.Items.Add(Val)
+                For Each AttName As String In [Enum].GetNames(GetType(GlobalAtt))
+                    Attribute.Items.Add(AttName)
                 Next
                 Attribute.Text = "Time0"
                 GlobalAttr = True       ' Don't redo list as long as it's the same
@@ -1003,8 +1003,8 @@ Public Class MaxiTesterExar
             AttBase.Visible = True
             If LocalAttr = False Then        ' Update selection of attributes if changed between global and local
                 Attribute.Items.Clear()
-                For Each Val As String In [Enum].GetNames(GetType(LocalAtt))
-                    Attribute.Items.Add(Val)
+                For Each AttName As String In [Enum].GetNames(GetType(LocalAtt))
+                    Attribute.Items.Add(AttName)
                 Next
                 Attribute.Text = "HourCounter0"
                 LocalAttr = True
@@ -1032,8 +1032,8 @@ Public Class MaxiTesterExar
             AttBase.Visible = True
             If LocalAttr = False Then        ' Update selection of attributes if changed between global and local
                 Attribute.Items.Clear()
-                For Each Val As String In [Enum].GetNames(GetType(LocalAtt))
-                    Attribute.Items.Add(Val)
+                For Each AttName As String In [Enum].GetNames(GetType(LocalAtt))
+                    Attribute.Items.Add(AttName)
                 Next
                 Attribute.Text = "HourCounter0"
                 LocalAttr = True
@@ -1273,34 +1273,34 @@ Public Class MaxiTesterExar
             Password6 >>= 1
         Next
 
-        Dim Test As Integer
+        Dim SignatureCode As Integer
 
-        ' DataType text not in this list leaves Test at 0, the UFIX code.
-        If DataType.Text = "UFIX" Then Test = &H0
-        If DataType.Text = "SFIX" Then Test = &H80
-        If DataType.Text = "UFIXBCD" Then Test = &H100
-        If DataType.Text = "SFIXBCD" Then Test = &H180
-        If DataType.Text = "UBCD" Then Test = &H200
-        If DataType.Text = "SBCD" Then Test = &H280
-        If DataType.Text = "FLOAT" Then Test = &H380
-        If DataType.Text = "STRING8" Then Test = &HB00
-        If DataType.Text = "STRING16" Then Test = &HB80
-        If DataType.Text = "TIME" Then Test = &HC80
-        If DataType.Text = "PATTERN" Then Test = &HD80
-        If DataType.Text = "LAMPCTRL" Then Test = &H1D80
-        If DataType.Text = "PRAW" Then Test = &HE00
-        If DataType.Text = "NRAW" Then Test = &HE80
-        If DataType.Text = "UNDEF" Then Test = &HF80
+        ' DataType text not in this list leaves SignatureCode at 0, the UFIX code.
+        If DataType.Text = "UFIX" Then SignatureCode = &H0
+        If DataType.Text = "SFIX" Then SignatureCode = &H80
+        If DataType.Text = "UFIXBCD" Then SignatureCode = &H100
+        If DataType.Text = "SFIXBCD" Then SignatureCode = &H180
+        If DataType.Text = "UBCD" Then SignatureCode = &H200
+        If DataType.Text = "SBCD" Then SignatureCode = &H280
+        If DataType.Text = "FLOAT" Then SignatureCode = &H380
+        If DataType.Text = "STRING8" Then SignatureCode = &HB00
+        If DataType.Text = "STRING16" Then SignatureCode = &HB80
+        If DataType.Text = "TIME" Then SignatureCode = &HC80
+        If DataType.Text = "PATTERN" Then SignatureCode = &HD80
+        If DataType.Text = "LAMPCTRL" Then SignatureCode = &H1D80
+        If DataType.Text = "PRAW" Then SignatureCode = &HE00
+        If DataType.Text = "NRAW" Then SignatureCode = &HE80
+        If DataType.Text = "UNDEF" Then SignatureCode = &HF80
 
         If AutoSignature.Checked Then
-            Test = Test Or Result
+            SignatureCode = SignatureCode Or Result
         Else
-            Test = Test Or &H7F
+            SignatureCode = SignatureCode Or &H7F
 
         End If
-        ' Test stays below 0x2000, so the first digit is always 0; it becomes the low digit of the
-        ' GenBits byte. Example: LAMPCTRL without Auto is 0x1DFF, shown as "0 1D FF".
-        Signature.Text = LUT((Test >> 16) And &HF) & " " & LUT((Test >> 12) And &HF) & LUT((Test >> 8) And &HF) & " " & LUT((Test >> 4) And &HF) & LUT(Test And &HF)
+        ' SignatureCode stays below 0x2000, so the first digit is always 0; it becomes the low digit
+        ' of the GenBits byte. Example: LAMPCTRL without Auto is 0x1DFF, shown as "0 1D FF".
+        Signature.Text = LUT((SignatureCode >> 16) And &HF) & " " & LUT((SignatureCode >> 12) And &HF) & LUT((SignatureCode >> 8) And &HF) & " " & LUT((SignatureCode >> 4) And &HF) & LUT(SignatureCode And &HF)
     End Sub
 
     Private Sub PNSID_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles PNSID.SelectedIndexChanged
@@ -1326,12 +1326,12 @@ Public Class MaxiTesterExar
     ''' "1" gives "F FF FE", and its 19 set bits flip it.
     ''' </summary>
     Private Sub PasswordGen(ByVal PasswordText As String)
-        Dim Password1 As UInteger
+        Dim PasswordNumber As UInteger
         Dim BitCounter As Integer
         ' Non-numeric text throws InvalidCastException and a negative number throws
         ' OverflowException. Only the low 20 bits matter.
-        Password1 = PasswordText
-        Dim Complement As Integer = (Not Password1) And &HFFFFF
+        PasswordNumber = PasswordText
+        Dim Complement As Integer = (Not PasswordNumber) And &HFFFFF
         ' The two Inserts assume five hex digits. Hex does not pad, so a complement below 0x10000
         ' splits differently, and one below 0x100 makes Insert throw.
         Password = Hex(Complement).Insert(1, Space).Insert(4, Space)
